@@ -1,0 +1,6 @@
+''' <summary>
+''' The window that paste shows while it copies; Form1.niantieed closes it when done.
+''' </summary>
+Public Class Form2
+
+End Class
