@@ -90,13 +90,13 @@ Public Class Form1
         For Each fi As System.IO.FileInfo In fis
             fileName = fi.Name  '得到文件的名字，例如：aaa.txt
             fullName = fi.FullName '得到文件的路径和名字，例如：C：/aaa/aaa.txt
+            str(0) = fileName
             ' pagefile.sys is not read for size or dates; it gets placeholder text instead.
             If fileName <> "pagefile.sys" Then
-                str(0) = fileName
                 ' The size is shown in bytes, for example 2048 becomes "2048 字节".
                 str(1) = fi.Length & " 字节"
                 str(2) = fi.CreationTime.ToString
-                str(3) = fi.LastAccessTime.ToString
+                str(3) = fi.LastWriteTime.ToString
             Else
                 str(1) = "未知大小"
                 str(2) = "未知日期"
@@ -261,20 +261,20 @@ Public Class Form1
         Dim sFls As String
         ' The destination folder is created before the source is checked, so a missing source
         ' still leaves an empty folder behind.
-        Directory.CreateDirectory(varToDirectory + varFromDirectory.Substring(varFromDirectory.LastIndexOf("\")))
+        Directory.CreateDirectory(varToDirectory + varFromDirectory.Substring(varFromDirectory.LastIndexOf(IO.Path.DirectorySeparatorChar)))
         If Not Directory.Exists(varFromDirectory) Then Exit Sub
         Dim fileList() As String
         Dim filess() As String
         fileList = Directory.GetDirectories(varFromDirectory)
         If fileList.Length > 0 Then
             For Each Fls In fileList
-                CopyFiles(Fls, varToDirectory + varFromDirectory.Substring(varFromDirectory.LastIndexOf("\")))
+                CopyFiles(Fls, varToDirectory + varFromDirectory.Substring(varFromDirectory.LastIndexOf(IO.Path.DirectorySeparatorChar)))
             Next
         End If
         filess = Directory.GetFiles(varFromDirectory)
         If filess.Length > 0 Then
             For Each sFls In filess
-                File.Copy(sFls, varToDirectory + varFromDirectory.Substring(varFromDirectory.LastIndexOf("\")) + sFls.Substring(sFls.LastIndexOf("\")), True)
+                File.Copy(sFls, varToDirectory + varFromDirectory.Substring(varFromDirectory.LastIndexOf(IO.Path.DirectorySeparatorChar)) + sFls.Substring(sFls.LastIndexOf(IO.Path.DirectorySeparatorChar)), True)
             Next
         End If
 
@@ -412,12 +412,11 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub 导入文件ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入文件ToolStripMenuItem.Click
+    Private Sub 导入文件ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入文件ToolStripMenuItem.Click, 导入文件RToolStripMenuItem.Click
         OpenFileDialog1.Filter = "应用程序|*.exe|文本文件|*.txt|图片文件|*.gif,*.png,*.jpg,*.tif,*.bmp|所有文件(*.*)|*.*"
         If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
-        ' The target is str, the folder last loaded through GetDrive. After opening a subfolder by
-        ' activation, this can differ from TextBox1.Text.
-        System.IO.File.Copy(OpenFileDialog1.FileName, str & "\" & New System.IO.FileInfo(OpenFileDialog1.FileName).Name, True)
+        ' The target is TextBox1.Text, the folder on screen, as for paste and drop.
+        System.IO.File.Copy(OpenFileDialog1.FileName, TextBox1.Text & "\" & New System.IO.FileInfo(OpenFileDialog1.FileName).Name, True)
         str = TextBox1.Text
         GetDrive()
     End Sub
