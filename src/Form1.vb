@@ -52,6 +52,9 @@ Public Class Form1
         LisrimageList.Images.Clear()
         ListView1.SmallImageList = LisrimageList
         ListView1.Clear()
+        ' Index 0 is the folder icon that every folder uses; the files' icons follow from 1.
+        SetIcon(LisrimageList, strName, 0)
+        SetIcon(LisrimageList2, strName, 1)
 
         ListView1.Columns.Add("文件名", 160, HorizontalAlignment.Left)
         ListView1.Columns.Add("文件大小", 120, HorizontalAlignment.Left)
@@ -187,10 +190,12 @@ Public Class Form1
                 System.Diagnostics.Process.Start(fullPath)
             Else
                 Try
+                    InitList2(fullPath)
                     pre.Add(fullPath) '其他则作为文件夹，再列出文件夹中的列表
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, "错误")
+                    InitList2(strFilePath)
                 End Try
-                InitList2(fullPath)
             End If
         Catch ex As Exception
         End Try
@@ -347,6 +352,7 @@ Public Class Form1
     End Sub
 
     Private Sub 复制ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 复制ToolStripMenuItem.Click
+        isjt = False
         copyed()
     End Sub
 
@@ -378,10 +384,12 @@ Public Class Form1
                 System.Diagnostics.Process.Start(fullPath)
             Else
                 Try
+                    InitList2(fullPath)
                     pre.Add(fullPath) '其他则作为文件夹，再列出文件夹中的列表
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, "错误")
+                    InitList2(strFilePath)
                 End Try
-                InitList2(fullPath)
             End If
         Catch ex As Exception
         End Try

@@ -101,6 +101,9 @@ Public Class Form1Tests
         Assert.Equal(Root, Form.TextBox1.Text)
         Assert.Equal({"a.txt", "docs"}, Names().OrderBy(Function(n) n).ToArray())
         Assert.Equal("5 字节", Item("a.txt").SubItems(1).Text)
+        ' The folders' icon at 0, then one icon per file.
+        Assert.Equal(2, Form.LisrimageList.Images.Count)
+        Assert.Equal({0, 1}, {Item("docs").ImageIndex, Item("a.txt").ImageIndex})
     End Sub
 
     <Fact>
@@ -132,6 +135,15 @@ Public Class Form1Tests
         Form.后退ToolStripMenuItem1.PerformClick()
         Assert.Equal(Root, Form.TextBox1.Text)
         Assert.Equal({"docs"}, Names())
+
+        ' A folder gone from disk since the listing: the error is shown and the folder on screen
+        ' is listed again.
+        Directory.Delete(Root + "/docs", True)
+        File.WriteAllText(Root + "/a.txt", "a")
+        Assert.Equal({"错误"}, Answering("OK", Sub() OpenItem("docs")))
+        Assert.Equal(Root, Form.TextBox1.Text)
+        Assert.Equal({"a.txt"}, Names())
+        Assert.Equal(Cursors.Arrow, Form.Cursor)
     End Sub
 
     <Fact>
@@ -176,7 +188,11 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub CopyPaste_CopiesFoldersAndFilesIntoFolderOnScreen()
-        CopyOrCutThenPasteIntoTarget(Function(f) f.复制ToolStripMenuItem)
+        ' Copy after a cut of the same items keeps the sources.
+        CopyOrCutThenPasteIntoTarget(Function(f)
+                                         f.AppToolStripMenuItem.PerformClick()
+                                         Return f.复制ToolStripMenuItem
+                                     End Function)
         Assert.True(File.Exists(Root + "/docs/inner/x.txt"))
         Assert.True(File.Exists(Root + "/a.txt"))
     End Sub
