@@ -23,6 +23,8 @@ Public Class Form1
     Private Declare Function SHGetFileInfo Lib "shell32.dll" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
 
     Private Declare Function ExtractIcon Lib "shell32.dll" Alias "ExtractIconA" (ByVal hInst As Integer, ByVal lpszExeFileName As String, ByVal nIconIndex As Integer) As Integer
+
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Integer
 #End Region
     ''' <summary>
     ''' pre is a stack whose last entry is the folder on screen. Back shows the second-to-last entry
@@ -152,6 +154,7 @@ Public Class Form1
                 If r.ToInt32 > 0 Then
                     Dim MyIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(shfi.hIcon)
                     imageList.Images.Add(MyIcon)
+                    DestroyIcon(shfi.hIcon)
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message)
@@ -163,6 +166,7 @@ Public Class Form1
                 If r.ToInt32 > 0 Then
                     Dim MyIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(shfi.hIcon)
                     imageList.Images.Add(MyIcon)
+                    DestroyIcon(shfi.hIcon)
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message)
