@@ -222,8 +222,8 @@ Public Class Form1
                     IO.File.Copy(g.ToString(), TextBox1.Text & "\" & New IO.FileInfo(g.ToString).Name, True)
                 End If
             Next
-            ' isjt is cleared before the deletions start, so cut mode ends even if a delete fails
-            ' and the sub exits early.
+            ' isjt is cleared before the deletions start; a source that cannot be deleted is
+            ' reported and the others are still deleted.
             If isjt = True Then
                 isjt = False
                 For Each g As Object In linshi
@@ -231,14 +231,14 @@ Public Class Form1
                         Try
                             IO.Directory.Delete(g.ToString, True)
                         Catch ex As Exception
-                            Exit Sub
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "错误")
                         End Try
                     End If
                     If IO.File.Exists(g.ToString) = True Then
                         Try
                             IO.File.Delete(g.ToString)
                         Catch ex As Exception
-                            Exit Sub
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "错误")
                         End Try
                     End If
 
@@ -325,16 +325,16 @@ Public Class Form1
                             Try
                                 IO.Directory.Delete(linshi.Item(i).ToString, True)
                             Catch ex As Exception
-                                ' A failed delete ends the sub, so later entries stay on disk and
-                                ' the list is not refreshed.
-                                Exit Sub
+                                ' A failed delete is reported; the later entries are still deleted
+                                ' and the list is refreshed.
+                                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "错误")
                             End Try
                         End If
                         If IO.File.Exists(linshi.Item(i).ToString) = True Then
                             Try
                                 IO.File.Delete(linshi.Item(i).ToString)
                             Catch ex As Exception
-                                Exit Sub
+                                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "错误")
                             End Try
                         End If
 
@@ -415,9 +415,13 @@ Public Class Form1
             Dim fileName() As String
             fileName = e.Data.GetData(DataFormats.FileDrop)
             For i As Integer = 0 To fileName.Length - 1
-                ' Each dropped file overwrites a file of the same name in the current folder, and
-                ' the list reloads after every file.
-                System.IO.File.Copy(fileName(i), TextBox1.Text & "\" & New System.IO.FileInfo(fileName(i)).Name, True)
+                ' Each dropped file or folder overwrites one of the same name in the current folder,
+                ' and the list reloads after every one.
+                If IO.Directory.Exists(fileName(i)) = True Then
+                    CopyFiles(fileName(i), TextBox1.Text)
+                Else
+                    System.IO.File.Copy(fileName(i), TextBox1.Text & "\" & New System.IO.FileInfo(fileName(i)).Name, True)
+                End If
                 str = TextBox1.Text
                 GetDrive()
             Next
@@ -425,7 +429,7 @@ Public Class Form1
     End Sub
 
     Private Sub 导入文件ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 导入文件ToolStripMenuItem.Click, 导入文件RToolStripMenuItem.Click
-        OpenFileDialog1.Filter = "应用程序|*.exe|文本文件|*.txt|图片文件|*.gif,*.png,*.jpg,*.tif,*.bmp|所有文件(*.*)|*.*"
+        OpenFileDialog1.Filter = "应用程序|*.exe|文本文件|*.txt|图片文件|*.gif;*.png;*.jpg;*.tif;*.bmp|所有文件(*.*)|*.*"
         If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         ' The target is TextBox1.Text, the folder on screen, as for paste and drop.
         System.IO.File.Copy(OpenFileDialog1.FileName, TextBox1.Text & "\" & New System.IO.FileInfo(OpenFileDialog1.FileName).Name, True)
