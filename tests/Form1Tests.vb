@@ -86,7 +86,9 @@ Public Class Form1Tests
     Private Function WaitForLines(ByVal log As String, ByVal count As Integer) As String()
         Dim deadline As Date = Date.Now.AddSeconds(10)
         While Date.Now < deadline AndAlso (Not File.Exists(log) OrElse File.ReadAllLines(log).Length < count)
-            Threading.Thread.Sleep(100)
+            ' Task.Delay, not Thread.Sleep: it starts Mono's timer thread during the run, which xunit's
+            ' exit watchdog would otherwise start while Mono shuts down, aborting the process.
+            Task.Delay(100).Wait()
         End While
         Return If(File.Exists(log), File.ReadAllLines(log), New String() {})
     End Function
