@@ -368,7 +368,7 @@ Public Class Form1
         deleted()
     End Sub
 
-    Private Sub refr_dj() Handles 刷新RToolStripMenuItem.Click
+    Private Sub 刷新RToolStripMenuItem_Click() Handles 刷新RToolStripMenuItem.Click
         str = TextBox1.Text
         GetDrive()
     End Sub
@@ -398,7 +398,7 @@ Public Class Form1
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub ListBox1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ListView1.DragEnter
+    Private Sub ListView1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ListView1.DragEnter
 
         ' Only shell file drops get the Copy effect; any other data leaves the drop refused.
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
@@ -407,7 +407,7 @@ Public Class Form1
     End Sub
 
 
-    Private Sub ListBox1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ListView1.DragDrop
+    Private Sub ListView1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ListView1.DragDrop
         '-----------------------------------------------------
         '事件说明:将文件由浏览器拖放到ListView1中
         '-----------------------------------------------------
@@ -465,7 +465,7 @@ Public Class Form1
     ''' <summary>
     ''' Closing the form ends the whole process.
     ''' </summary>
-    Private Sub mm() Handles MyBase.FormClosing
+    Private Sub Form1_FormClosing() Handles MyBase.FormClosing
         End
     End Sub
 
