@@ -32,14 +32,14 @@ Partial Class Form1
         Me.关于ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.后退ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem
         Me.TextBox1 = New System.Windows.Forms.TextBox
-        Me.LisrimageList2 = New System.Windows.Forms.ImageList(Me.components)
-        Me.LisrimageList = New System.Windows.Forms.ImageList(Me.components)
+        Me.LargeImageList = New System.Windows.Forms.ImageList(Me.components)
+        Me.SmallImageList = New System.Windows.Forms.ImageList(Me.components)
         Me.TreeImageList = New System.Windows.Forms.ImageList(Me.components)
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.启动YToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripSeparator
         Me.刷新RToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.AppToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.剪切ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator
         Me.复制ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.粘贴ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -140,17 +140,17 @@ Partial Class Form1
         Me.TextBox1.TabIndex = 3
         Me.TextBox1.Visible = False
         '
-        'LisrimageList2
+        'LargeImageList
         '
-        Me.LisrimageList2.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
-        Me.LisrimageList2.ImageSize = New System.Drawing.Size(16, 16)
-        Me.LisrimageList2.TransparentColor = System.Drawing.Color.Transparent
+        Me.LargeImageList.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
+        Me.LargeImageList.ImageSize = New System.Drawing.Size(16, 16)
+        Me.LargeImageList.TransparentColor = System.Drawing.Color.Transparent
         '
-        'LisrimageList
+        'SmallImageList
         '
-        Me.LisrimageList.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
-        Me.LisrimageList.ImageSize = New System.Drawing.Size(16, 16)
-        Me.LisrimageList.TransparentColor = System.Drawing.Color.Transparent
+        Me.SmallImageList.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
+        Me.SmallImageList.ImageSize = New System.Drawing.Size(16, 16)
+        Me.SmallImageList.TransparentColor = System.Drawing.Color.Transparent
         '
         'TreeImageList
         '
@@ -160,7 +160,7 @@ Partial Class Form1
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.启动YToolStripMenuItem, Me.ToolStripMenuItem4, Me.刷新RToolStripMenuItem, Me.AppToolStripMenuItem, Me.ToolStripMenuItem1, Me.复制ToolStripMenuItem, Me.粘贴ToolStripMenuItem, Me.ToolStripMenuItem2, Me.删除ToolStripMenuItem1, Me.ToolStripMenuItem6, Me.导入文件RToolStripMenuItem, Me.属性ToolStripMenuItem})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.启动YToolStripMenuItem, Me.ToolStripMenuItem4, Me.刷新RToolStripMenuItem, Me.剪切ToolStripMenuItem, Me.ToolStripMenuItem1, Me.复制ToolStripMenuItem, Me.粘贴ToolStripMenuItem, Me.ToolStripMenuItem2, Me.删除ToolStripMenuItem1, Me.ToolStripMenuItem6, Me.导入文件RToolStripMenuItem, Me.属性ToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.Size = New System.Drawing.Size(163, 204)
         '
@@ -183,12 +183,12 @@ Partial Class Form1
         Me.刷新RToolStripMenuItem.Size = New System.Drawing.Size(162, 22)
         Me.刷新RToolStripMenuItem.Text = "刷新(R)"
         '
-        'AppToolStripMenuItem
+        '剪切ToolStripMenuItem
         '
-        Me.AppToolStripMenuItem.Name = "AppToolStripMenuItem"
-        Me.AppToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
-        Me.AppToolStripMenuItem.Size = New System.Drawing.Size(162, 22)
-        Me.AppToolStripMenuItem.Text = "剪切(T)"
+        Me.剪切ToolStripMenuItem.Name = "剪切ToolStripMenuItem"
+        Me.剪切ToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
+        Me.剪切ToolStripMenuItem.Size = New System.Drawing.Size(162, 22)
+        Me.剪切ToolStripMenuItem.Text = "剪切(T)"
         '
         'ToolStripMenuItem1
         '
@@ -290,7 +290,7 @@ Partial Class Form1
         Me.ListView1.Location = New System.Drawing.Point(0, 25)
         Me.ListView1.Name = "ListView1"
         Me.ListView1.Size = New System.Drawing.Size(928, 519)
-        Me.ListView1.SmallImageList = Me.LisrimageList
+        Me.ListView1.SmallImageList = Me.SmallImageList
         Me.ListView1.TabIndex = 8
         Me.ListView1.UseCompatibleStateImageBehavior = False
         '
@@ -332,11 +332,11 @@ Partial Class Form1
     Friend WithEvents 文件ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 退出ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
-    Friend WithEvents LisrimageList2 As System.Windows.Forms.ImageList
-    Friend WithEvents LisrimageList As System.Windows.Forms.ImageList
+    Friend WithEvents LargeImageList As System.Windows.Forms.ImageList
+    Friend WithEvents SmallImageList As System.Windows.Forms.ImageList
     Friend WithEvents TreeImageList As System.Windows.Forms.ImageList
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents AppToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 剪切ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents 复制ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 粘贴ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -50,13 +50,13 @@ Public Class Form1
     Dim isjt As Boolean = False
     Private Sub InitList2(ByVal strName As String)
         Cursor = Cursors.WaitCursor '修改光标图标
-        LisrimageList2.Images.Clear()
-        LisrimageList.Images.Clear()
-        ListView1.SmallImageList = LisrimageList
+        LargeImageList.Images.Clear()
+        SmallImageList.Images.Clear()
+        ListView1.SmallImageList = SmallImageList
         ListView1.Clear()
         ' Index 0 is the folder icon that every folder uses; the files' icons follow from 1.
-        SetIcon(LisrimageList, strName, 0)
-        SetIcon(LisrimageList2, strName, 1)
+        SetIcon(SmallImageList, strName, 0)
+        SetIcon(LargeImageList, strName, 1)
 
         ListView1.Columns.Add("文件名", 160, HorizontalAlignment.Left)
         ListView1.Columns.Add("文件大小", 120, HorizontalAlignment.Left)
@@ -110,16 +110,16 @@ Public Class Form1
 
             Dim ShellPath As String = fi.FullName
             Try
-                ' 0 and 1 convert to False and True, so LisrimageList gets the small icon (&H1)
-                ' and LisrimageList2 the large one.
-                SetIcon(LisrimageList, ShellPath, 0)
-                SetIcon(LisrimageList2, ShellPath, 1)
+                ' 0 and 1 convert to False and True, so SmallImageList gets the small icon (&H1)
+                ' and LargeImageList the large one.
+                SetIcon(SmallImageList, ShellPath, 0)
+                SetIcon(LargeImageList, ShellPath, 1)
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
 
 
-            ' index2 counts on exactly one icon being added to LisrimageList per file. A file
+            ' index2 counts on exactly one icon being added to SmallImageList per file. A file
             ' whose icon lookup returns 0 adds none and shifts the icons of the files after it.
             Dim lvi As New ListViewItem(str, index2)
             ListView1.Items.Insert(index1, lvi)
@@ -350,7 +350,7 @@ Public Class Form1
         End Try
 
     End Sub
-    Private Sub AppToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AppToolStripMenuItem.Click
+    Private Sub 剪切ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 剪切ToolStripMenuItem.Click
         isjt = True
         copyed()
     End Sub

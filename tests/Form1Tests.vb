@@ -104,7 +104,7 @@ Public Class Form1Tests
         Assert.Equal({"a.txt", "docs"}, Names().OrderBy(Function(n) n).ToArray())
         Assert.Equal("5 字节", Item("a.txt").SubItems(1).Text)
         ' The folders' icon at 0, then one icon per file.
-        Assert.Equal(2, Form.LisrimageList.Images.Count)
+        Assert.Equal(2, Form.SmallImageList.Images.Count)
         Assert.Equal({0, 1}, {Item("docs").ImageIndex, Item("a.txt").ImageIndex})
     End Sub
 
@@ -192,7 +192,7 @@ Public Class Form1Tests
     Public Sub CopyPaste_CopiesFoldersAndFilesIntoFolderOnScreen()
         ' Copy after a cut of the same items keeps the sources.
         CopyOrCutThenPasteIntoTarget(Function(f)
-                                         f.AppToolStripMenuItem.PerformClick()
+                                         f.剪切ToolStripMenuItem.PerformClick()
                                          Return f.复制ToolStripMenuItem
                                      End Function)
         Assert.True(File.Exists(Root + "/docs/inner/x.txt"))
@@ -201,7 +201,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub CutPaste_MovesFoldersAndFilesIntoFolderOnScreen()
-        CopyOrCutThenPasteIntoTarget(Function(f) f.AppToolStripMenuItem)
+        CopyOrCutThenPasteIntoTarget(Function(f) f.剪切ToolStripMenuItem)
         Assert.False(Directory.Exists(Root + "/docs"))
         Assert.False(File.Exists(Root + "/a.txt"))
     End Sub
