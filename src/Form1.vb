@@ -47,7 +47,7 @@ Public Class Form1
     Dim strFilePath As String = ""
     Dim treenode As TreeNode
     Dim isSplit As Boolean = True
-    Dim isjt As Boolean = False
+    Dim isCut As Boolean = False
     Private Sub InitList2(ByVal strName As String)
         Cursor = Cursors.WaitCursor '修改光标图标
         LargeImageList.Images.Clear()
@@ -204,17 +204,17 @@ Public Class Form1
         Catch ex As Exception
         End Try
     End Sub
-    Dim linshi As New ArrayList()
+    Dim selectedPaths As New ArrayList()
     Dim str As String = Application.StartupPath + "/data/{4FD56465-C1S88-C5S4S-FC4D8-CC5D00}/user1"
     ''' <summary>
-    ''' Pastes every path in linshi into TextBox1.Text. All copies run before any delete, so an
-    ''' exception during copying leaves every source in place even in cut mode.
+    ''' Pastes every path in selectedPaths into TextBox1.Text. All copies run before any delete, so
+    ''' an exception during copying leaves every source in place even in cut mode.
     ''' </summary>
-    Private Sub niantieed()
+    Private Sub PasteCopied()
         Dim fs As New Form2
         fs.Show()
         Try
-            For Each g As Object In linshi
+            For Each g As Object In selectedPaths
                 If IO.Directory.Exists(g.ToString) = True Then
                     CopyFiles(g.ToString, TextBox1.Text)
                 End If
@@ -222,11 +222,11 @@ Public Class Form1
                     IO.File.Copy(g.ToString(), TextBox1.Text & "\" & New IO.FileInfo(g.ToString).Name, True)
                 End If
             Next
-            ' isjt is cleared before the deletions start; a source that cannot be deleted is
+            ' isCut is cleared before the deletions start; a source that cannot be deleted is
             ' reported and the others are still deleted.
-            If isjt = True Then
-                isjt = False
-                For Each g As Object In linshi
+            If isCut = True Then
+                isCut = False
+                For Each g As Object In selectedPaths
                     If IO.Directory.Exists(g.ToString) = True Then
                         Try
                             IO.Directory.Delete(g.ToString, True)
@@ -289,50 +289,50 @@ Public Class Form1
 
     End Sub
     ''' <summary>
-    ''' Stores only the full paths from Tag and touches no files; cut differs only in setting isjt
+    ''' Stores only the full paths from Tag and touches no files; cut differs only in setting isCut
     ''' first.
     ''' </summary>
-    Private Sub copyed()
+    Private Sub CopySelected()
         Dim item As ListViewItem
-        linshi.Clear()
+        selectedPaths.Clear()
         For Each item In ListView1.SelectedItems
-            linshi.Add(item.Tag)
+            selectedPaths.Add(item.Tag)
         Next
 
     End Sub
     Private Sub 删除ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        deleted()
+        DeleteSelected()
     End Sub
 
 
-    Private Sub deleted()
+    Private Sub DeleteSelected()
         Try
             If ListView1.SelectedItems.Count > 0 Then
                 If MessageBox.Show("真的要删除吗？", "小心", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                     Dim item As ListViewItem
                     ' Paths are collected before the items are removed, because removing them
                     ' empties the selection the paths come from.
-                    linshi.Clear()
+                    selectedPaths.Clear()
                     For Each item In ListView1.SelectedItems
-                        linshi.Add(item.Tag)
+                        selectedPaths.Add(item.Tag)
                     Next
                     For Each item In ListView1.SelectedItems
                         ListView1.Items.Remove(item)
                     Next
                     Dim i As Integer = 0
-                    For i = 0 To linshi.Count - 1
-                        If IO.Directory.Exists(linshi.Item(i).ToString) = True Then
+                    For i = 0 To selectedPaths.Count - 1
+                        If IO.Directory.Exists(selectedPaths.Item(i).ToString) = True Then
                             Try
-                                IO.Directory.Delete(linshi.Item(i).ToString, True)
+                                IO.Directory.Delete(selectedPaths.Item(i).ToString, True)
                             Catch ex As Exception
                                 ' A failed delete is reported; the later entries are still deleted
                                 ' and the list is refreshed.
                                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "错误")
                             End Try
                         End If
-                        If IO.File.Exists(linshi.Item(i).ToString) = True Then
+                        If IO.File.Exists(selectedPaths.Item(i).ToString) = True Then
                             Try
-                                IO.File.Delete(linshi.Item(i).ToString)
+                                IO.File.Delete(selectedPaths.Item(i).ToString)
                             Catch ex As Exception
                                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "错误")
                             End Try
@@ -342,7 +342,7 @@ Public Class Form1
                 End If
             End If
 
-            linshi.Clear()
+            selectedPaths.Clear()
             str = TextBox1.Text
             GetDrive()
         Catch ex As Exception
@@ -351,21 +351,21 @@ Public Class Form1
 
     End Sub
     Private Sub 剪切ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 剪切ToolStripMenuItem.Click
-        isjt = True
-        copyed()
+        isCut = True
+        CopySelected()
     End Sub
 
     Private Sub 复制ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 复制ToolStripMenuItem.Click
-        isjt = False
-        copyed()
+        isCut = False
+        CopySelected()
     End Sub
 
     Private Sub 粘贴ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 粘贴ToolStripMenuItem.Click
-        niantieed()
+        PasteCopied()
     End Sub
 
     Private Sub 删除ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 删除ToolStripMenuItem1.Click
-        deleted()
+        DeleteSelected()
     End Sub
 
     Private Sub 刷新RToolStripMenuItem_Click() Handles 刷新RToolStripMenuItem.Click

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The window that paste shows while it copies; Form1.niantieed closes it when done.
+''' The window that paste shows while it copies; Form1.PasteCopied closes it when done.
 ''' </summary>
 Public Class Form2
 
