@@ -34,15 +34,13 @@ Public Class Form1
     Dim pre As New System.Collections.Specialized.StringCollection  'pre前、next后进先出
     Dim iNext As New System.Collections.Specialized.StringCollection
     ''' <summary>
-    ''' Lists the folder in the field str and pushes it on pre. Refresh, paste and delete all call
-    ''' this, so each of them adds another entry that Back has to pass.
+    ''' Lists the folder in the field folderToShow and pushes it on pre. Refresh, paste and delete
+    ''' all call this, so each of them adds another entry that Back has to pass.
     ''' </summary>
-    Public Sub GetDrive() '获取主要信息并输出
+    Public Sub ShowFolder() '获取主要信息并输出
 
-        Dim isFirst As Boolean       '(是否是第一次运行时)
-        isFirst = True
-        InitList2(str)
-        pre.Add(str)
+        InitList2(folderToShow)
+        pre.Add(folderToShow)
     End Sub
     Dim strFilePath As String = ""
     Dim treenode As TreeNode
@@ -86,7 +84,7 @@ Public Class Form1
         Catch ex As Exception
             Return
         End Try
-        Dim str(3) As String
+        Dim cells(3) As String
         Dim index1 As Integer = 0
         Dim index2 As Integer = 1
         Dim fileName As String = "" '临时转换变量
@@ -95,17 +93,17 @@ Public Class Form1
         For Each fi As System.IO.FileInfo In fis
             fileName = fi.Name  '得到文件的名字，例如：aaa.txt
             fullName = fi.FullName '得到文件的路径和名字，例如：C：/aaa/aaa.txt
-            str(0) = fileName
+            cells(0) = fileName
             ' pagefile.sys is not read for size or dates; it gets placeholder text instead.
             If fileName <> "pagefile.sys" Then
                 ' The size is shown in bytes, for example 2048 becomes "2048 字节".
-                str(1) = fi.Length & " 字节"
-                str(2) = fi.CreationTime.ToString
-                str(3) = fi.LastWriteTime.ToString
+                cells(1) = fi.Length & " 字节"
+                cells(2) = fi.CreationTime.ToString
+                cells(3) = fi.LastWriteTime.ToString
             Else
-                str(1) = "未知大小"
-                str(2) = "未知日期"
-                str(3) = "未知日期"
+                cells(1) = "未知大小"
+                cells(2) = "未知日期"
+                cells(3) = "未知日期"
             End If
 
             Dim ShellPath As String = fi.FullName
@@ -121,7 +119,7 @@ Public Class Form1
 
             ' index2 counts on exactly one icon being added to SmallImageList per file. A file
             ' whose icon lookup returns 0 adds none and shifts the icons of the files after it.
-            Dim lvi As New ListViewItem(str, index2)
+            Dim lvi As New ListViewItem(cells, index2)
             ListView1.Items.Insert(index1, lvi)
             lvi.Tag = fullName
             index1 += 1
@@ -182,7 +180,7 @@ Public Class Form1
         ListView1.FullRowSelect = True
         ListView1.View = View.Details
         Me.TextBox1.Text = Application.StartupPath
-        GetDrive()
+        ShowFolder()
     End Sub
     Private Sub ListView1_ItemActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.ItemActivate
         ' The path is rebuilt from strFilePath and the shown name; Tag is not used here.
@@ -205,7 +203,7 @@ Public Class Form1
         End Try
     End Sub
     Dim selectedPaths As New ArrayList()
-    Dim str As String = Application.StartupPath + "/data/{4FD56465-C1S88-C5S4S-FC4D8-CC5D00}/user1"
+    Dim folderToShow As String = Application.StartupPath + "/data/{4FD56465-C1S88-C5S4S-FC4D8-CC5D00}/user1"
     ''' <summary>
     ''' Pastes every path in selectedPaths into TextBox1.Text. All copies run before any delete, so
     ''' an exception during copying leaves every source in place even in cut mode.
@@ -246,8 +244,8 @@ Public Class Form1
             End If
             fs.Close()
             MsgBox("复制完成!", MsgBoxStyle.Information, "完成")
-            str = TextBox1.Text
-            GetDrive()
+            folderToShow = TextBox1.Text
+            ShowFolder()
         Catch ex As Exception
             If fs.Visible = True Then
                 fs.Close()
@@ -343,8 +341,8 @@ Public Class Form1
             End If
 
             selectedPaths.Clear()
-            str = TextBox1.Text
-            GetDrive()
+            folderToShow = TextBox1.Text
+            ShowFolder()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "错误")
         End Try
@@ -369,8 +367,8 @@ Public Class Form1
     End Sub
 
     Private Sub 刷新RToolStripMenuItem_Click() Handles 刷新RToolStripMenuItem.Click
-        str = TextBox1.Text
-        GetDrive()
+        folderToShow = TextBox1.Text
+        ShowFolder()
     End Sub
 
     Private Sub 后退ToolStripMenuItem1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 后退ToolStripMenuItem1.Click
@@ -422,8 +420,8 @@ Public Class Form1
                 Else
                     System.IO.File.Copy(fileName(i), TextBox1.Text & "\" & New System.IO.FileInfo(fileName(i)).Name, True)
                 End If
-                str = TextBox1.Text
-                GetDrive()
+                folderToShow = TextBox1.Text
+                ShowFolder()
             Next
         End If
     End Sub
@@ -433,8 +431,8 @@ Public Class Form1
         If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         ' The target is TextBox1.Text, the folder on screen, as for paste and drop.
         System.IO.File.Copy(OpenFileDialog1.FileName, TextBox1.Text & "\" & New System.IO.FileInfo(OpenFileDialog1.FileName).Name, True)
-        str = TextBox1.Text
-        GetDrive()
+        folderToShow = TextBox1.Text
+        ShowFolder()
     End Sub
     Private Sub 退出ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 退出ToolStripMenuItem.Click
         End
