@@ -53,8 +53,8 @@ Public Class Form1
         ListView1.SmallImageList = SmallImageList
         ListView1.Clear()
         ' Index 0 is the folder icon that every folder uses; the files' icons follow from 1.
-        SetIcon(SmallImageList, strName, 0)
-        SetIcon(LargeImageList, strName, 1)
+        SetIcon(SmallImageList, strName, False)
+        SetIcon(LargeImageList, strName, True)
 
         ListView1.Columns.Add("文件名", 160, HorizontalAlignment.Left)
         ListView1.Columns.Add("文件大小", 120, HorizontalAlignment.Left)
@@ -68,25 +68,24 @@ Public Class Form1
         ' Files are inserted from position 0 as well, so in the finished list they come before the
         ' folders.
         For Each chFolder As System.IO.DirectoryInfo In dir.GetDirectories
-            Dim TemporaryLi As New ListViewItem(chFolder.Name, 0)
-            TemporaryLi.Tag = chFolder.FullName
-            ListView1.Items.Insert(i, TemporaryLi)
+            Dim folderItem As New ListViewItem(chFolder.Name, 0)
+            folderItem.Tag = chFolder.FullName
+            ListView1.Items.Insert(i, folderItem)
             i += 1
         Next chFolder
 
 
-        Dim di As New System.IO.DirectoryInfo(strName)
         Dim fis() As System.IO.FileInfo
         ' strFilePath and TextBox1 are set only after the files are listed, so if GetFiles fails
         ' they still hold the previous folder.
         Try
-            fis = di.GetFiles()
+            fis = dir.GetFiles()
         Catch ex As Exception
             Return
         End Try
         Dim cells(3) As String
-        Dim index1 As Integer = 0
-        Dim index2 As Integer = 1
+        Dim position As Integer = 0
+        Dim iconIndex As Integer = 1
         Dim fileName As String = "" '临时转换变量
         Dim fullName As String = ""
 
@@ -106,24 +105,22 @@ Public Class Form1
                 cells(3) = "未知日期"
             End If
 
-            Dim ShellPath As String = fi.FullName
             Try
-                ' 0 and 1 convert to False and True, so SmallImageList gets the small icon (&H1)
-                ' and LargeImageList the large one.
-                SetIcon(SmallImageList, ShellPath, 0)
-                SetIcon(LargeImageList, ShellPath, 1)
+                ' SmallImageList gets the small icon (&H1) and LargeImageList the large one.
+                SetIcon(SmallImageList, fullName, False)
+                SetIcon(LargeImageList, fullName, True)
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
 
 
-            ' index2 counts on exactly one icon being added to SmallImageList per file. A file
+            ' iconIndex counts on exactly one icon being added to SmallImageList per file. A file
             ' whose icon lookup returns 0 adds none and shifts the icons of the files after it.
-            Dim lvi As New ListViewItem(cells, index2)
-            ListView1.Items.Insert(index1, lvi)
+            Dim lvi As New ListViewItem(cells, iconIndex)
+            ListView1.Items.Insert(position, lvi)
             lvi.Tag = fullName
-            index1 += 1
-            index2 += 1
+            position += 1
+            iconIndex += 1
 
         Next fi
         ' From here on TextBox1.Text is the current folder. Paste, drop, delete and refresh all
@@ -141,10 +138,10 @@ Public Class Form1
     ''' </summary>
     ''' <param name="imageList">ImageList控件</param>
     ''' <param name="FileName">文件名</param>
-    ''' <param name="tf">大小图标（小图标，大图标）</param>
-    Private Sub SetIcon(ByVal imageList As ImageList, ByVal FileName As String, ByVal tf As Boolean)
+    ''' <param name="large">大小图标（小图标，大图标）</param>
+    Private Sub SetIcon(ByVal imageList As ImageList, ByVal FileName As String, ByVal large As Boolean)
         Dim shfi As New SHFILEINFO
-        If tf = True Then
+        If large = True Then
             ' &H100 asks the shell for an icon handle in hIcon; a nonzero return means the call
             ' succeeded.
             Dim r As IntPtr = SHGetFileInfo(FileName, 0, shfi, 100, &H4000 Or &H100)
