@@ -18,7 +18,7 @@ Public Class Form1
         Public szDisplayName As String
         <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=80)> _
         Public szTypeName As String
-    End Structure 'ssorce:结构体返回文件的名字，相关信息，以及图标句柄
+    End Structure '结构体返回文件的名字，相关信息，以及图标句柄
 
     Private Declare Function SHGetFileInfo Lib "shell32.dll" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
 
@@ -206,32 +206,32 @@ Public Class Form1
     ''' an exception during copying leaves every source in place even in cut mode.
     ''' </summary>
     Private Sub PasteCopied()
-        Dim fs As New Form2
-        fs.Show()
+        Dim copyingWindow As New Form2
+        copyingWindow.Show()
         Try
-            For Each g As Object In selectedPaths
-                If IO.Directory.Exists(g.ToString) = True Then
-                    CopyFiles(g.ToString, TextBox1.Text)
+            For Each source As Object In selectedPaths
+                If IO.Directory.Exists(source.ToString) = True Then
+                    CopyFiles(source.ToString, TextBox1.Text)
                 End If
-                If IO.File.Exists(g.ToString) = True Then
-                    IO.File.Copy(g.ToString(), TextBox1.Text & "\" & New IO.FileInfo(g.ToString).Name, True)
+                If IO.File.Exists(source.ToString) = True Then
+                    IO.File.Copy(source.ToString(), TextBox1.Text & "\" & New IO.FileInfo(source.ToString).Name, True)
                 End If
             Next
             ' isCut is cleared before the deletions start; a source that cannot be deleted is
             ' reported and the others are still deleted.
             If isCut = True Then
                 isCut = False
-                For Each g As Object In selectedPaths
-                    If IO.Directory.Exists(g.ToString) = True Then
+                For Each source As Object In selectedPaths
+                    If IO.Directory.Exists(source.ToString) = True Then
                         Try
-                            IO.Directory.Delete(g.ToString, True)
+                            IO.Directory.Delete(source.ToString, True)
                         Catch ex As Exception
                             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "错误")
                         End Try
                     End If
-                    If IO.File.Exists(g.ToString) = True Then
+                    If IO.File.Exists(source.ToString) = True Then
                         Try
-                            IO.File.Delete(g.ToString)
+                            IO.File.Delete(source.ToString)
                         Catch ex As Exception
                             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "错误")
                         End Try
@@ -239,13 +239,13 @@ Public Class Form1
 
                 Next
             End If
-            fs.Close()
+            copyingWindow.Close()
             MsgBox("复制完成!", MsgBoxStyle.Information, "完成")
             folderToShow = TextBox1.Text
             ShowFolder()
         Catch ex As Exception
-            If fs.Visible = True Then
-                fs.Close()
+            If copyingWindow.Visible = True Then
+                copyingWindow.Close()
                 MsgBox("复制失败!", MsgBoxStyle.Critical, "错误")
             End If
 
@@ -261,24 +261,24 @@ Public Class Form1
     ''' </summary>
     Private Sub CopyFiles(ByVal varFromDirectory As String, ByVal varToDirectory As String)
         '复制文件夹
-        Dim Fls As String
-        Dim sFls As String
+        Dim subFolder As String
+        Dim sourceFile As String
         ' The destination folder is created before the source is checked, so a missing source
         ' still leaves an empty folder behind.
         Directory.CreateDirectory(varToDirectory + varFromDirectory.Substring(varFromDirectory.LastIndexOf(IO.Path.DirectorySeparatorChar)))
         If Not Directory.Exists(varFromDirectory) Then Exit Sub
-        Dim fileList() As String
-        Dim filess() As String
-        fileList = Directory.GetDirectories(varFromDirectory)
-        If fileList.Length > 0 Then
-            For Each Fls In fileList
-                CopyFiles(Fls, varToDirectory + varFromDirectory.Substring(varFromDirectory.LastIndexOf(IO.Path.DirectorySeparatorChar)))
+        Dim subFolders() As String
+        Dim files() As String
+        subFolders = Directory.GetDirectories(varFromDirectory)
+        If subFolders.Length > 0 Then
+            For Each subFolder In subFolders
+                CopyFiles(subFolder, varToDirectory + varFromDirectory.Substring(varFromDirectory.LastIndexOf(IO.Path.DirectorySeparatorChar)))
             Next
         End If
-        filess = Directory.GetFiles(varFromDirectory)
-        If filess.Length > 0 Then
-            For Each sFls In filess
-                File.Copy(sFls, varToDirectory + varFromDirectory.Substring(varFromDirectory.LastIndexOf(IO.Path.DirectorySeparatorChar)) + sFls.Substring(sFls.LastIndexOf(IO.Path.DirectorySeparatorChar)), True)
+        files = Directory.GetFiles(varFromDirectory)
+        If files.Length > 0 Then
+            For Each sourceFile In files
+                File.Copy(sourceFile, varToDirectory + varFromDirectory.Substring(varFromDirectory.LastIndexOf(IO.Path.DirectorySeparatorChar)) + sourceFile.Substring(sourceFile.LastIndexOf(IO.Path.DirectorySeparatorChar)), True)
             Next
         End If
 
