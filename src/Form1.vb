@@ -407,15 +407,15 @@ Public Class Form1
         '事件说明:将文件由浏览器拖放到ListView1中
         '-----------------------------------------------------
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
-            Dim fileName() As String
-            fileName = e.Data.GetData(DataFormats.FileDrop)
-            For i As Integer = 0 To fileName.Length - 1
+            Dim droppedPaths() As String
+            droppedPaths = e.Data.GetData(DataFormats.FileDrop)
+            For i As Integer = 0 To droppedPaths.Length - 1
                 ' Each dropped file or folder overwrites one of the same name in the current folder,
                 ' and the list reloads after every one.
-                If IO.Directory.Exists(fileName(i)) = True Then
-                    CopyFiles(fileName(i), TextBox1.Text)
+                If IO.Directory.Exists(droppedPaths(i)) = True Then
+                    CopyFiles(droppedPaths(i), TextBox1.Text)
                 Else
-                    System.IO.File.Copy(fileName(i), TextBox1.Text & "\" & New System.IO.FileInfo(fileName(i)).Name, True)
+                    System.IO.File.Copy(droppedPaths(i), TextBox1.Text & "\" & New System.IO.FileInfo(droppedPaths(i)).Name, True)
                 End If
                 folderToShow = TextBox1.Text
                 ShowFolder()
